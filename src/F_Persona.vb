@@ -508,6 +508,7 @@ Public Class F_Persona
 
                 'ファイルを閉じる
                 FileStr.Close()
+                ListHead()
 
                 ' Copied without a range check against the number of entries read.
                 SndNextFile = Ini_SndListSelect
@@ -640,7 +641,7 @@ Public Class F_Persona
             'シーク追従
             If oForm_PlayInfo_Front.Visible Then
                 oForm_PlayInfo_Front.Location = New Point(oForm_PlayInfo_Front.Location.X + (e.X - mousePoint.X), oForm_PlayInfo_Front.Location.Y)
-                oForm_PlayInfo_Hid.Location = New Point(oForm_PlayInfo_Front.Location.X + (e.X - mousePoint.X), oForm_PlayInfo_Front.Location.Y)
+                oForm_PlayInfo_Hid.Location = New Point(oForm_PlayInfo_Hid.Location.X + (e.X - mousePoint.X), oForm_PlayInfo_Hid.Location.Y)
                 oForm_SndTime.Location = New Point(oForm_SndTime.Location.X + (e.X - mousePoint.X), oForm_SndTime.Location.Y)
                 oForm_SndVolume.Location = New Point(oForm_SndVolume.Location.X + (e.X - mousePoint.X), oForm_SndVolume.Location.Y)
                 oForm_PlaySeq.Location = New Point(oForm_PlaySeq.Location.X + (e.X - mousePoint.X), oForm_PlaySeq.Location.Y)
@@ -760,6 +761,7 @@ Public Class F_Persona
             For i254 = 0 To files.Length - 1
                 GetAllFiles(files(i254), "*.*", ALLFileList, i254)
             Next
+            ListHead()
         Catch ex As System.Exception
             MsgBox(ex.Message)
         End Try
@@ -1220,8 +1222,8 @@ Public Class F_Persona
                 AudioStop()
             End If
             StrMaxTime = "00:00"
-            ' The list box must already hold an item at SndNextFile, or this throws into the
-            ' Catch. ListHead fills the list box when the list is shown.
+            ' ListHead rebuilds the list box whenever SndFiles is replaced, so it holds the row
+            ' at SndNextFile.
             oForm_SoundList.ListBox1.SelectedIndex = SndNextFile
             Ini_SndListSelect = SndNextFile
 
@@ -1541,7 +1543,7 @@ Public Class F_Persona
             oForm_SndVolume.TopMost = True
             oForm_PlaySeq.TopMost = True
 
-            MMenu_Topmost.Checked = True
+            MMenu_Topmost.Checked = False
         Else '最前面ではない
             Me.TopMost = False
             oForm_SoundList.TopMost = False
@@ -1553,7 +1555,7 @@ Public Class F_Persona
             oForm_SndTime.TopMost = False
             oForm_SndVolume.TopMost = False
             oForm_PlaySeq.TopMost = False
-            MMenu_Topmost.Checked = False
+            MMenu_Topmost.Checked = True
         End If
     End Sub
     'サウンドリストのみのTopMost変数
