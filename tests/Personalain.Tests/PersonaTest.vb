@@ -40,13 +40,6 @@ Public MustInherit Class PersonaTest
         End Using
     End Sub
 
-    ''' <summary>
-    ''' A SaveSnd.lis line as ReadSound builds it.
-    ''' </summary>
-    Public Shared Function SndEntry(ByVal index As Integer, ByVal path As String) As String
-        Return CStr(index) & vbTab & IO.Path.GetFileNameWithoutExtension(path) & vbTab & path & vbTab & "00:00"
-    End Function
-
     Protected Sub New()
         WorkDir = Path.Combine(Path.GetTempPath(), "persona_" & Guid.NewGuid().ToString("N"))
         Dim imgDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "img")
@@ -70,14 +63,15 @@ Public MustInherit Class PersonaTest
     End Sub
 
     ''' <summary>
-    ''' Writes the tracks as WAV files of the given lengths and returns their SaveSnd.lis text.
+    ''' Writes the tracks as WAV files of the given lengths and returns their SaveSnd.lis text,
+    ''' a line each as ReadSound builds it.
     ''' </summary>
     Protected Function Tracks(ByVal ParamArray seconds() As Double) As String
         Dim lines As New List(Of String)
         For i As Integer = 0 To seconds.Length - 1
             Dim wav As String = Path.Combine(WorkDir, "music", "track" & CStr(i) & ".wav")
             WriteWav(wav, seconds(i))
-            lines.Add(SndEntry(i, wav))
+            lines.Add(CStr(i) & vbTab & "track" & CStr(i) & vbTab & wav & vbTab & "00:00")
         Next
         Return String.Join(vbCrLf, lines) & vbCrLf
     End Function
@@ -95,10 +89,6 @@ Public MustInherit Class PersonaTest
         Return Field(Of T)(Persona, name)
     End Function
 
-    Protected Sub SetField(ByVal owner As Object, ByVal name As String, ByVal value As Object)
-        owner.GetType().GetField(name, Flags).SetValue(owner, value)
-    End Sub
-
     ''' <summary>
     ''' Calls a method by name, such as an event handler or a protected On... raiser.
     ''' </summary>
@@ -113,9 +103,11 @@ Public MustInherit Class PersonaTest
         Throw New MissingMethodException(owner.GetType().Name, name)
     End Function
 
-    Protected Sub Mouse(ByVal target As Control, ByVal eventName As String, ByVal x As Integer, ByVal y As Integer, _
-                        Optional ByVal button As MouseButtons = MouseButtons.Left)
-        Invoke(target, "On" & eventName, New MouseEventArgs(button, 1, x, y, 0))
+    ''' <summary>
+    ''' Raises a left-button mouse event at (x, y).
+    ''' </summary>
+    Protected Sub Mouse(ByVal target As Control, ByVal eventName As String, ByVal x As Integer, ByVal y As Integer)
+        Invoke(target, "On" & eventName, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
     End Sub
 
     ''' <summary>
