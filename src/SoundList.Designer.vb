@@ -33,6 +33,7 @@ Partial Class SoundList
         '
         'ListBox1
         '
+        Me.ListBox1.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.ListBox1.Location = New System.Drawing.Point(10, 10)
         Me.ListBox1.Name = "ListBox1"
         Me.ListBox1.Size = New System.Drawing.Size(320, 60)
