@@ -9,7 +9,6 @@ Public Class Audio
     Private StartSec As Double
     Private PlayClock As New Stopwatch()
     Private PlayFlag, PauseFlag As Boolean
-    Private VolumeValue As Integer
 
     ''' <summary>
     ''' Reads the length of a .wav, .mp3, .wma or .ogg file; a file it cannot read throws.
@@ -88,11 +87,4 @@ Public Class Audio
     ''' Attenuation in hundredths of a decibel: 0 is full volume and -10000 silence.
     ''' </summary>
     Public Property Volume() As Integer
-        Get
-            Return VolumeValue
-        End Get
-        Set(ByVal value As Integer)
-            VolumeValue = value
-        End Set
-    End Property
 End Class

@@ -8,6 +8,7 @@ Public Class PanelTests
     <Fact>
     Public Sub DraggingTheSeekMarkerSeeks()
         Start(IniText(showInfo:=True), Tracks(90))
+        ' Played, then paused, so the position stays where the drag puts it.
         Persona.GetSndFlag = 1
         Persona.GetSndFlag = 1
         Dim seq As PlaySeq = Form(Of PlaySeq)("oForm_PlaySeq")
