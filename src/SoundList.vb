@@ -36,8 +36,9 @@ Partial Public Class SoundList
     '通常表示とフルスクリーンの切り替え
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Row 6 slides the list up and turns it full screen; row 5 brings it back. The frames
-        ' of the row do the rest, as the other animation starters leave them to.
-        If MainForm.TimerAllCT <= 10 Then
+        ' of the row do the rest, as the other animation starters leave them to. From 8 on,
+        ' Timer1_Tick runs an action row, which would cut the slide off after its first frame.
+        If MainForm.TimerAllCT <= 7 Then
             If MainForm.SLFullSc = 0 Then
                 MainForm.SysAnim = 6
             Else

@@ -41,4 +41,19 @@ Public Class SoundListTests
         Assert.Equal(New Point(420, 480), list.Location)
         Assert.Equal(300, list.Width)
     End Sub
+
+    <Fact>
+    Public Sub ListButtonWaitsWhileAnActionRowIsDue()
+        Start(IniText(showList:=True))
+        Dim list As SoundList = Form(Of SoundList)("oForm_SoundList")
+        list.Button1.PerformClick()
+        RunAnimation()
+
+        ' At 8 the next tick runs an action row, which would stop the slide back after frame 0.
+        Persona.TimerAllCT = 8
+        list.Button1.PerformClick()
+        RunAnimation()
+        Assert.Equal(1, Persona.SLFullSc)
+        Assert.Equal(New Point(0, 0), list.Location)
+    End Sub
 End Class
