@@ -116,6 +116,8 @@ Public Class F_Persona
     Public SndAudios As Microsoft.DirectX.AudioVideoPlayback.Audio
     'サウンドオーディオの再生位置フィールド
     Public SndNextFile As Integer
+    '欠落ファイルの連続スキップ数フィールド
+    Private SndSkipCT As Integer
 
     '再生処理用フィールド
     '再生時間・イコライザフィールド
@@ -196,14 +198,15 @@ Public Class F_Persona
     ''' <summary>
     ''' Reads 25 entries in a fixed order that must match WriteIni one for one. A new setting
     ''' has to go in at the same position in both. If an entry fails to convert, control jumps
-    ''' to the Catch: settings read before it stay loaded and later ones keep their current
-    ''' values.
+    ''' to the Catch, which closes the file: settings read before it stay loaded and later ones
+    ''' keep their current values.
     ''' </summary>
     Public Sub ReadIni()
+        Dim FileStr As System.IO.StreamReader = Nothing
         Try
             If System.IO.File.Exists(IniFile) Then
                 ' Shift_Jis is the same encoding as code page 932 used by WriteIni.
-                Dim FileStr As New System.IO.StreamReader(IniFile, System.Text.Encoding.GetEncoding("Shift_Jis"))
+                FileStr = New System.IO.StreamReader(IniFile, System.Text.Encoding.GetEncoding("Shift_Jis"))
                 Dim ReadString As String = FileStr.ReadLine
                 'サウンドリスト
                 Ini_ShowList = CBool(ReadString)
@@ -308,6 +311,9 @@ Public Class F_Persona
                 ArrayOPAnime(2) = "Plain.Ini" & ControlChars.Tab & "2" 'NotFile
             End If
         Catch ex As system.Exception
+            If FileStr IsNot Nothing Then
+                FileStr.Close()
+            End If
             'ステータスフラグ
             ArrayOPAnime(2) = "Plain.Ini" & ControlChars.Tab & "1" 'Error
             MsgBox(ex.Message)
@@ -681,7 +687,8 @@ Public Class F_Persona
                 If SndAudios.Playing Or SndAudios.Paused Then
                     AudioStop()
                     ' Clearing SndAudios makes SndPlay(1) below build a new Audio instead of
-                    ' toggling pause.
+                    ' toggling pause. The old one is released first.
+                    SndAudios.Dispose()
                     SndAudios = Nothing
                 End If
             End If
@@ -754,8 +761,8 @@ Public Class F_Persona
             'ドラッグされているファイルを配列で返す
             'フォルダの場合はフォルダ名
             files = CType(e.Data.GetData(DataFormats.FileDrop), String())
-            ' SubFolderCT numbers audio files found inside folders. A file dropped directly
-            ' uses its position in the drop instead.
+            ' SubFolderCT numbers the audio files in the order they are found, whether
+            ' dropped directly or found inside folders.
             SubFolderCT = 0
             'ドラッグされたファイル数分読み込みだけする
             For i254 = 0 To files.Length - 1
@@ -798,7 +805,8 @@ Public Class F_Persona
                     GetAllFiles(subFolder, searchPattern, files, ct)
                 Next
             Else
-                ReadSound(folder, ct)
+                ReadSound(folder, SubFolderCT)
+                SubFolderCT = SubFolderCT + 1
             End If
         Catch ex As System.Exception
             MsgBox(ex.Message)
@@ -1025,6 +1033,7 @@ Public Class F_Persona
             g.DrawImage(png, 0, 0)
             ' Two closing frames, 80 ms apart, drawn while blocking the UI thread.
             Thread.Sleep(80)
+            png.Dispose()
             png = New Bitmap("img/29/03.png")
             g.DrawImage(png, 0, 0)
             g.Dispose()
@@ -1136,8 +1145,11 @@ Public Class F_Persona
                 ' With no Audio yet, any flag starts the current entry.
                 If SndAudios Is Nothing Then
                     'オーディオの初期生成
-                    TimerSnd.Start()
                     AudioPlay()
+                    ' TimerSnd reads SndAudios on each tick, so it runs only once there is one.
+                    If SndAudios IsNot Nothing Then
+                        TimerSnd.Start()
+                    End If
                 Else
                     Select Case Flag
                         Case 1
@@ -1228,12 +1240,24 @@ Public Class F_Persona
             Ini_SndListSelect = SndNextFile
 
             PropertySt = Split(SndFiles(SndNextFile), ControlChars.Tab)
-            ' A missing file is skipped by moving to the next entry and calling AudioPlay
-            ' again.
+            ' A missing file is skipped by moving to the next entry, from the last back to the
+            ' first, and calling AudioPlay again. SndSkipCT ends the round when no entry's file
+            ' is left.
             If System.IO.File.Exists(PropertySt(2)) = False Then
                 SndNextFile = SndNextFile + 1
-                AudioPlay()
+                If SndNextFile > SndFiles.Length - 1 Then
+                    SndNextFile = 0
+                End If
+                SndSkipCT = SndSkipCT + 1
+                If SndSkipCT < SndFiles.Length Then
+                    AudioPlay()
+                End If
+                SndSkipCT = 0
             Else
+                ' The Audio of the previous track is released before the next one replaces it.
+                If SndAudios IsNot Nothing Then
+                    SndAudios.Dispose()
+                End If
                 SndAudios = New Microsoft.DirectX.AudioVideoPlayback.Audio(PropertySt(2))
                 ' Duration is rounded up to whole seconds: 185.2 s becomes 186 and shows as
                 ' 03:06.
@@ -1481,7 +1505,7 @@ Public Class F_Persona
     Private Sub TimerSnd_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerSnd.Tick
         Try
             STSecond = CInt(Math.Ceiling(SndAudios.CurrentPosition) Mod 60)
-            STMinute = CInt(Math.Floor(SndAudios.CurrentPosition / 60))
+            STMinute = CInt(Math.Floor(Math.Ceiling(SndAudios.CurrentPosition) / 60))
             ' SndSeqence is the seek marker offset, from 0 to 180.
             SndSeqence = CInt(SndAudios.CurrentPosition / SndSeqRate)
 
@@ -1638,12 +1662,13 @@ Public Class F_Persona
                 oForm_SoundList.Location = New Point(Ini_SndListFormX, Ini_SndListFormY)
                 ShowListDef(Ini_ListSize)
                 ListHead()
-                If oForm_SoundList.ListBox1.SelectedIndex >= 0 Then
+                If SndNextFile < oForm_SoundList.ListBox1.Items.Count Then
                     oForm_SoundList.ListBox1.SelectedIndex = SndNextFile
                 End If
                 MMenu_List.Checked = True
             Catch ex As System.exception
-
+                MsgBox(ex.Message & ":M_L")
+                MMenu_List.Checked = oForm_SoundList.Visible
             End Try
         Else
             oForm_SoundList.Visible = False
@@ -1922,6 +1947,8 @@ Public Class F_Persona
             Dim g As Graphics = oForm_Button_Next.CreateGraphics()
             g.DrawImage(ImgButton_Next, 0, 0)
             g.Dispose()
+            ' Flipped back, so the next showing mirrors the Pre image again.
+            ImgButton_Next.RotateFlip(RotateFlipType.RotateNoneFlipX)
         Catch ex As system.exception
             MsgBox(ex.Message)
         End Try

@@ -5,6 +5,8 @@
 ''' sees tracks start, pause, seek and end as it would on a device.
 ''' </summary>
 Public Class Audio
+    Implements IDisposable
+
     Private LengthSec As Double
     Private StartSec As Double
     Private PlayClock As New Stopwatch()
@@ -31,6 +33,15 @@ Public Class Audio
     Public Sub Pause()
         PlayFlag = False
         PauseFlag = True
+        PlayClock.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' Releases the track: it stops, as a released device buffer would.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        PlayFlag = False
+        PauseFlag = False
         PlayClock.Stop()
     End Sub
 

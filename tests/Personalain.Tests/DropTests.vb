@@ -37,6 +37,11 @@ Public Class DropTests
         Assert.True(Form(Of Ball)("oForm_Ball").Visible)
         Assert.True(Field(Of Timer)(Persona, "TimerBall").Enabled)
         Assert.Equal(1, Field(Of Integer)(Persona, "SysActFlag"))
+
+        ' A file dropped with a folder is numbered in the order of the drop.
+        WriteWav(Path.Combine(WorkDir, "single.wav"), 1)
+        Assert.Equal(DragDropEffects.Copy, Drop(Path.Combine(WorkDir, "single.wav"), folder))
+        Assert.Equal({" 01 . single", " 02 . one", " 03 . two", " 04 . three"}, list.ListBox1.Items.Cast(Of String)().ToArray())
     End Sub
 
     <Fact>

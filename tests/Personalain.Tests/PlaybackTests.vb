@@ -139,4 +139,21 @@ Public Class PlaybackTests
         Assert.Equal(0, Persona.SndNextFile)
         Assert.True(Audio.Playing)
     End Sub
+
+    <Fact>
+    Public Sub MissingFilesArePassedOverPastTheLastAndNoneLeftPlaysNothing()
+        Start(IniText(listSelect:=1), Tracks(1, 1, 1))
+        Dim timerSnd As Timer = Field(Of Timer)(Persona, "TimerSnd")
+        Directory.Delete(Path.Combine(WorkDir, "music"), True)
+
+        Key(Persona, Keys.X)
+        Assert.Null(Audio)
+        Assert.False(timerSnd.Enabled)
+
+        WriteWav(Path.Combine(WorkDir, "music", "track0.wav"), 1)
+        Key(Persona, Keys.X)
+        Assert.Equal(0, Persona.SndNextFile)
+        Assert.True(Audio.Playing)
+        Assert.True(timerSnd.Enabled)
+    End Sub
 End Class
