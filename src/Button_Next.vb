@@ -36,7 +36,7 @@ Partial Public Class Button_Next
 
     End Sub
     '0229
-    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub Button_Next_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' In edit mode a left press only records the grab point. Otherwise any button press sends
         ' command 3; each button form has its own code.
         If FormXY_Button_Next = True Then
@@ -53,7 +53,7 @@ Partial Public Class Button_Next
     End Sub
 
 
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub Button_Next_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If FormXY_Button_Next = True Then
             If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
                 ' Move by the cursor's offset from the grab point, then store the new position in
@@ -68,10 +68,10 @@ Partial Public Class Button_Next
 
     'For the KeyDown
     '使用先で、どの形式があるかのテストが入る。
-    Public Sub Next_KeyDown(ByVal sender As Object, _
+    Public Sub Button_Next_KeyDown(ByVal sender As Object, _
       ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Forwards keys so shortcuts still work while this window has focus.
-        MainForm.Form1_KeyDown(sender, e)
+        MainForm.F_Persona_KeyDown(sender, e)
 
     End Sub
 

@@ -36,7 +36,7 @@ Partial Public Class Button_Pre
 
     End Sub
     '0229
-    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub Button_Pre_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' In edit mode a left press only records the grab point. Otherwise any press sends command
         ' 4, and errors show in a message box.
         If FormXY_Button_Pre = True Then
@@ -53,7 +53,7 @@ Partial Public Class Button_Pre
     End Sub
 
 
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub Button_Pre_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If FormXY_Button_Pre = True Then
             If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
                 ' Move by the cursor's offset from the grab point and store the new position in

@@ -27,7 +27,7 @@ Partial Class F_Persona
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
     Friend WithEvents MMenu_Repeat As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MMenu_ForceEnd As System.Windows.Forms.MenuItem
     Friend WithEvents MMenu_AnimeStop As System.Windows.Forms.MenuItem
     Friend WithEvents MMenu_OPAnime As System.Windows.Forms.MenuItem
     Friend WithEvents MMenu_End As System.Windows.Forms.MenuItem
@@ -55,7 +55,7 @@ Partial Class F_Persona
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.MMenu_Repeat = New System.Windows.Forms.MenuItem
         Me.MenuItem4 = New System.Windows.Forms.MenuItem
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.MMenu_ForceEnd = New System.Windows.Forms.MenuItem
         Me.MMenu_AnimeStop = New System.Windows.Forms.MenuItem
         Me.MMenu_OPAnime = New System.Windows.Forms.MenuItem
         Me.MMenu_End = New System.Windows.Forms.MenuItem
@@ -67,7 +67,7 @@ Partial Class F_Persona
         '
         'MainMenu
         '
-        Me.MainMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MMenu_Topmost, Me.MMenu_ChangeSndForms, Me.MMenu_Mini, Me.MenuItem1, Me.MMenu_List, Me.MMenu_ShowSndButton, Me.MMenu_SndInfo, Me.MenuItem2, Me.MMenu_Repeat, Me.MenuItem4, Me.MenuItem3, Me.MMenu_AnimeStop, Me.MMenu_OPAnime, Me.MMenu_End})
+        Me.MainMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MMenu_Topmost, Me.MMenu_ChangeSndForms, Me.MMenu_Mini, Me.MenuItem1, Me.MMenu_List, Me.MMenu_ShowSndButton, Me.MMenu_SndInfo, Me.MenuItem2, Me.MMenu_Repeat, Me.MenuItem4, Me.MMenu_ForceEnd, Me.MMenu_AnimeStop, Me.MMenu_OPAnime, Me.MMenu_End})
         '
         'MMenu_Topmost
         '
@@ -119,10 +119,10 @@ Partial Class F_Persona
         Me.MenuItem4.Index = 9
         Me.MenuItem4.Text = "-"
         '
-        'MenuItem3
+        'MMenu_ForceEnd
         '
-        Me.MenuItem3.Index = 10
-        Me.MenuItem3.Text = "強制終了"
+        Me.MMenu_ForceEnd.Index = 10
+        Me.MMenu_ForceEnd.Text = "強制終了"
         '
         'MMenu_AnimeStop
         '

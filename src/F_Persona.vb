@@ -531,7 +531,7 @@ Public Class F_Persona
 
 #Region "フォーム操作"
     '全体的なキー設定部分
-    Public Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Public Sub F_Persona_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' X toggles play and pause, V stops, B skips forward, Z skips back. Up and down change
         ' volume; left and right seek one step.
         Select Case e.KeyCode
@@ -611,13 +611,13 @@ Public Class F_Persona
     End Sub
 
     'マウス移動メソッド
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub F_Persona_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
             mousePoint = New Point(e.X, e.Y)
             Autive()
         End If
     End Sub
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub F_Persona_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
             '移動量を計算してフォーム中央座標を算出
             Me.Left = Me.Left + (e.X - mousePoint.X)
@@ -1480,7 +1480,7 @@ Public Class F_Persona
 #Region "タイマー処理"
 
     'タイマーを起動処理
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerAnime.Tick
+    Private Sub TimerAnime_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerAnime.Tick
         ' TimerAllCT counts ticks of the default loop. After 8 of them, an AnimetionAct
         ' sequence runs until it reaches an empty frame, which resets the count to 0.
         If TimerAllCT > 7 Then
@@ -1534,7 +1534,7 @@ Public Class F_Persona
         End Try
     End Sub
     'その他タイマー
-    Public Sub etcTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerEtc.Tick
+    Public Sub TimerEtc_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerEtc.Tick
         ' 0 runs the opening list, 1 the silver tray flicker.
         Select Case EtcTimeFlag
             Case 0
@@ -1554,7 +1554,7 @@ Public Class F_Persona
 #Region "常駐アイコン関連"
     '常駐アイコン関連
     'TopMostの変更
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_Topmost.Click
+    Private Sub MMenu_Topmost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_Topmost.Click
         If MMenu_Topmost.Checked Then
             Me.TopMost = True
             oForm_SoundList.TopMost = True
@@ -1609,7 +1609,7 @@ Public Class F_Persona
     End Sub
 
     'アニメーションストップ
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_AnimeStop.Click
+    Private Sub MMenu_AnimeStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_AnimeStop.Click
         If TimerAnime.Enabled Then
             TimerAnime.Stop()
             MMenu_AnimeStop.Checked = True
@@ -1677,7 +1677,7 @@ Public Class F_Persona
     End Sub
 
     '再生ボタン表示
-    Private Sub MenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_ShowSndButton.Click
+    Private Sub MMenu_ShowSndButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_ShowSndButton.Click
         M_Button()
     End Sub
     Public Sub M_Button()
@@ -1707,7 +1707,7 @@ Public Class F_Persona
     End Sub
 
     '再生情報表示
-    Private Sub MenuItem3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_SndInfo.Click
+    Private Sub MMenu_SndInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_SndInfo.Click
         M_R()
     End Sub
     Public Sub M_R()
@@ -1754,7 +1754,7 @@ Public Class F_Persona
     End Sub
 
     '終了
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_End.Click
+    Private Sub MMenu_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_End.Click
         ' Saves settings and playlist first; the force-quit item closes without saving.
         WriteIni()
         WriteSL()
@@ -1803,7 +1803,7 @@ Public Class F_Persona
     End Sub
 
     '強制終了
-    Private Sub MenuItem3_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub MMenu_ForceEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MMenu_ForceEnd.Click
         Me.Close()
     End Sub
 

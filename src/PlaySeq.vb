@@ -38,7 +38,7 @@ Partial Public Class PlaySeq
 
     End Sub
     '0229
-    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub PlaySeq_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' Always draggable, with no edit-mode check.
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             mousePoint = New Point(e.X, e.Y)
@@ -46,7 +46,7 @@ Partial Public Class PlaySeq
         End If
     End Sub
 
-    Private Sub Form1_MouseUP(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+    Private Sub PlaySeq_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             ' Snaps back into InfoX+50 to InfoX+230. A drag can overshoot that range because the
             ' move handler checks the position from before the move.
@@ -55,7 +55,7 @@ Partial Public Class PlaySeq
         End If
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub PlaySeq_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             If InfoX + 50 <= Me.Location.X And InfoX + 230 >= Me.Location.X Then
                 Me.Left = Me.Left + (e.X - mousePoint.X)
@@ -76,10 +76,10 @@ Partial Public Class PlaySeq
 
     'For the KeyDown
     '使用先で、どの形式があるかのテストが入る。
-    Public Sub Next_KeyDown(ByVal sender As Object, _
+    Public Sub PlaySeq_KeyDown(ByVal sender As Object, _
       ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Forwards keys to the main window's handler.
-        MainForm.Form1_KeyDown(sender, e)
+        MainForm.F_Persona_KeyDown(sender, e)
 
     End Sub
 

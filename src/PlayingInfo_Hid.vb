@@ -36,7 +36,7 @@ Partial Public Class PlayingInfo_Hid
 
     End Sub
     '0229
-    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub PlayingInfo_Hid_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' Only edit mode reacts here; a press outside it sends no command.
         If FormXY_PlayInfo_Hid = True Then
             If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
@@ -46,7 +46,7 @@ Partial Public Class PlayingInfo_Hid
     End Sub
 
 
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub PlayingInfo_Hid_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If FormXY_PlayInfo_Hid = True Then
             If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
                 ' Vertical drag only. The Top goes to GetFPoint, and unlike the front bar no saved

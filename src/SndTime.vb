@@ -29,7 +29,7 @@ Public Class SndTime
 	End Sub
 	Dim mousePoint As Point
 
-	Private Sub Form1_MouseDown(ByVal sender As Object, _
+	Private Sub SndTime_MouseDown(ByVal sender As Object, _
 		ByVal e As System.Windows.Forms.MouseEventArgs) Handles _
 		MyBase.MouseDown
 		If FormXY_SndTime = True Then
@@ -38,7 +38,7 @@ Public Class SndTime
 			End If
 		End If
 	End Sub
-	Private Sub Form1_MouseMove(ByVal sender As Object, _
+	Private Sub SndTime_MouseMove(ByVal sender As Object, _
 		ByVal e As System.Windows.Forms.MouseEventArgs) Handles _
 		MyBase.MouseMove
 		If FormXY_SndTime = True Then

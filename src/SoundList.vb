@@ -37,7 +37,7 @@ Partial Public Class SoundList
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Row 6 slides the list up and turns it full screen; row 5 brings it back. The frames
         ' of the row do the rest, as the other animation starters leave them to. From 8 on,
-        ' Timer1_Tick runs an action row, which would cut the slide off after its first frame.
+        ' TimerAnime_Tick runs an action row, which would cut the slide off after its first frame.
         If MainForm.TimerAllCT <= 7 Then
             If MainForm.SLFullSc = 0 Then
                 MainForm.SysAnim = 6
@@ -49,14 +49,14 @@ Partial Public Class SoundList
     End Sub
 
     '0229
-    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub SoundList_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' Always draggable, with no edit-mode check.
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             mousePoint = New Point(e.X, e.Y)
         End If
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub SoundList_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             ' Move by the cursor's offset from the grab point and store the new position in
             ' the main window.
@@ -77,11 +77,11 @@ Partial Public Class SoundList
 
     'For the KeyDown
     '使用先で、どの形式があるかのテストが入る。
-    Public Sub Next_KeyDown(ByVal sender As Object, _
+    Public Sub SoundList_KeyDown(ByVal sender As Object, _
       ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' KeyPreview brings the list box's keys here first; they go to the main window's
         ' handler.
-        MainForm.Form1_KeyDown(sender, e)
+        MainForm.F_Persona_KeyDown(sender, e)
 
     End Sub
 End Class

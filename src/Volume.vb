@@ -37,7 +37,7 @@ Partial Public Class Volume
 
     End Sub
     '0229
-    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub Volume_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' Always draggable, with no edit-mode check.
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             mousePoint = New Point(e.X, e.Y)
@@ -45,7 +45,7 @@ Partial Public Class Volume
         End If
     End Sub
 
-    Private Sub Form1_MouseUP(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+    Private Sub Volume_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             ' Snaps back into InfoX+290 to InfoX+390, the settings 0 to 100, keeping the slant.
             If InfoX + 290 > Me.Location.X Then Me.Left = InfoX + 290
@@ -54,7 +54,7 @@ Partial Public Class Volume
         End If
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub Volume_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             If InfoX + 290 <= Me.Location.X And InfoX + 390 >= Me.Location.X Then
                 Me.Left = Me.Left + (e.X - mousePoint.X)
@@ -74,10 +74,10 @@ Partial Public Class Volume
 
     'For the KeyDown
     '使用先で、どの形式があるかのテストが入る。
-    Public Sub Next_KeyDown(ByVal sender As Object, _
+    Public Sub Volume_KeyDown(ByVal sender As Object, _
       ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Forwards keys to the main window's handler.
-        MainForm.Form1_KeyDown(sender, e)
+        MainForm.F_Persona_KeyDown(sender, e)
 
     End Sub
 

@@ -60,7 +60,7 @@ Public Class MenuTests
         ' Force quit leaves the saved files as they were.
         Dim saved As String = File.ReadAllText("Plain.ini")
         Item("MMenu_Repeat").PerformClick()
-        Item("MenuItem3").PerformClick()
+        Item("MMenu_ForceEnd").PerformClick()
         Assert.True(Persona.IsDisposed)
         Assert.Equal(saved, File.ReadAllText("Plain.ini"))
     End Sub

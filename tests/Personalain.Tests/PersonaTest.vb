@@ -129,7 +129,7 @@ Public MustInherit Class PersonaTest
     Protected Sub RunAnimation()
         Dim ticks As Integer = 0
         Do
-            Invoke(Persona, "Timer1_Tick", Persona, EventArgs.Empty)
+            Invoke(Persona, "TimerAnime_Tick", Persona, EventArgs.Empty)
             ticks += 1
         Loop While Field(Of Integer)(Persona, "SysActFlag") <> 0 And ticks < 100
     End Sub
