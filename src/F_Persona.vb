@@ -710,7 +710,7 @@ Public Class F_Persona
     'ドラッグが開始されたときの処理
     Public Sub CilantDragEnter(ByVal e As System.Windows.Forms.DragEventArgs)
         Try
-            Dim i250 As Integer
+            Dim FileCT As Integer
             Dim files As String()
             DD_GetFlag = 0 'TRUEエラー
 
@@ -724,15 +724,15 @@ Public Class F_Persona
             files = CType(e.Data.GetData(DataFormats.FileDrop), String())
 
             'ドラッグされているファイルの数だけ処理をする
-            For i250 = 0 To files.Length - 1
+            For FileCT = 0 To files.Length - 1
                 'ファイルの種類を調べる
-                Select Case Strings.Right(files(i250).ToUpper, 4)
+                Select Case Strings.Right(files(FileCT).ToUpper, 4)
                     ' An item passes if the last four characters of its name are .WAV, .MP3,
                     ' .WMA or .OGG in any case, or if it is an existing folder. A single other
                     ' item rejects the whole drop and plays the error animation.
                     Case ".WAV", ".MP3", ".WMA", ".OGG"
                     Case Else
-                        If System.IO.Directory.Exists(files(i250)) = False Then
+                        If System.IO.Directory.Exists(files(FileCT)) = False Then
                             DD_GetFlag = 1
                             If TimerAllCT <= 10 Then
                                 SysAnim = 4 'フォームエラー
@@ -753,7 +753,7 @@ Public Class F_Persona
     Public Sub CilantDragDrop(ByVal e As System.Windows.Forms.DragEventArgs)
         Try
             Dim files As String()
-            Dim i254 As Integer
+            Dim FileCT As Integer
 
             ' Discards the previous playlist.
             ReDim SndFiles(0)
@@ -765,8 +765,8 @@ Public Class F_Persona
             ' dropped directly or found inside folders.
             SubFolderCT = 0
             'ドラッグされたファイル数分読み込みだけする
-            For i254 = 0 To files.Length - 1
-                GetAllFiles(files(i254), "*.*", ALLFileList, i254)
+            For FileCT = 0 To files.Length - 1
+                GetAllFiles(files(FileCT), "*.*", ALLFileList)
             Next
             ListHead()
         Catch ex As System.Exception
@@ -776,8 +776,7 @@ Public Class F_Persona
     'サブフォルダ内のファイル一覧を取得関数
     Public Sub GetAllFiles(ByVal folder As String _
                            , ByVal searchPattern As String _
-                           , ByRef files As ArrayList _
-                           , ByVal ct As Integer)
+                           , ByRef files As ArrayList)
         Dim subFolder As String
         Dim FolderList As String()
         Dim SybStr As String
@@ -802,7 +801,7 @@ Public Class F_Persona
                 ' サブフォルダ数分ループする 
                 For Each subFolder In FolderList
                     ' 再帰呼出によるサブフォルダ内のファイル一覧取得 
-                    GetAllFiles(subFolder, searchPattern, files, ct)
+                    GetAllFiles(subFolder, searchPattern, files)
                 Next
             Else
                 ReadSound(folder, SubFolderCT)
