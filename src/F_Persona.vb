@@ -833,8 +833,7 @@ Public Class F_Persona
             If TimerDefCT = 0 Then
                 ' Frame 0 holds for a random 300 to 2999 ms, since the upper bound is
                 ' exclusive. Frames 1 and 2 use the interval from the set file.
-                Dim timerCt As Integer = Ran.Next(300, 3000)
-                TimerAnime.Interval = timerCt
+                TimerAnime.Interval = Ran.Next(300, 3000)
             Else
                 TimerAnime.Interval = CInt(AniS(1))
             End If
@@ -1067,8 +1066,6 @@ Public Class F_Persona
         End Try
     End Sub
     Public Sub OPAnime()
-        Dim r As Brush = Nothing
-        Dim e As DrawItemEventArgs
         Dim ArrayED() As String
         Dim ListStr As String
         Try
@@ -1138,7 +1135,6 @@ Public Class F_Persona
     ''' entry and 4 to the previous. Does nothing while the playlist is empty.
     ''' </summary>
     Public Sub SndPlay(ByVal Flag As Integer)
-        Dim MaxValue As Integer
         Try
             If SndFiles(0) <> Nothing Then
                 ' With no Audio yet, any flag starts the current entry.
@@ -1172,17 +1168,14 @@ Public Class F_Persona
                                 AudioStop()
                             End If
                             If oForm_Button_PP.Visible Then
-                                If oForm_Button_PP.Visible Then
-                                    ShowButtonPlay()
-                                End If
+                                ShowButtonPlay()
                             End If
                         Case 3
                             SndNextFile = SndNextFile + 1
-                            MaxValue = SndFiles.Length - 1
                             ' Wraps around: with 5 entries, next from 4 gives 0 and previous
                             ' from 0 gives 4. Playback follows only if a track is playing;
                             ' when paused or stopped, only the index moves.
-                            If SndNextFile > MaxValue Then
+                            If SndNextFile > SndFiles.Length - 1 Then
                                 SndNextFile = 0
                             End If
                             If SndAudios.Playing Then
@@ -1219,7 +1212,6 @@ Public Class F_Persona
     Public Sub AudioPlay()
         Dim STLMinute As Integer
         Dim STLSecond As Integer
-        Dim StrMaxTime As String
         Dim PropertySt() As String
         Try
             ' The character, silver tray and ball animations start only while TimerAllCT is 10
@@ -1232,7 +1224,6 @@ Public Class F_Persona
             If SndAudios IsNot Nothing Then
                 AudioStop()
             End If
-            StrMaxTime = "00:00"
             ' ListHead rebuilds the list box whenever SndFiles is replaced, so it holds the row
             ' at SndNextFile.
             oForm_SoundList.ListBox1.SelectedIndex = SndNextFile
@@ -1262,8 +1253,7 @@ Public Class F_Persona
                 ' 03:06.
                 STLMinute = CInt(Math.Floor(Math.Ceiling(SndAudios.Duration) / 60))
                 STLSecond = CInt(Math.Ceiling(SndAudios.Duration) Mod 60)
-                StrMaxTime = Format(STLMinute, "00") & ":" & Format(STLSecond, "00")
-                oForm_SndTime.Label_MaxTime.Text = StrMaxTime
+                oForm_SndTime.Label_MaxTime.Text = Format(STLMinute, "00") & ":" & Format(STLSecond, "00")
 
                 ' Volume is set before Play so the track starts at the current level.
                 SndAudios.Volume = SndVolX
@@ -1986,42 +1976,35 @@ Public Class F_Persona
         ' RNum is 0 to 4. 0 hides all three label sets, 1 shows set 1, 2 shows sets 1 and 2,
         ' and 3 or 4 show all three. It is drawn again on every 100 ms tick.
         Dim RNum As Integer = trayRan.Next(5)
-        Dim ST1, ST2, ST3 As Boolean
         If 1 <= RNum Then
-            ST1 = True
-            oForm_SilverTray.Label_Lef1.Visible = ST1
-            oForm_SilverTray.Label_Rig1.Visible = ST1
-            oForm_SilverTray.Label_F3.Visible = ST1
-            oForm_SilverTray.Label_F4.Visible = ST1
+            oForm_SilverTray.Label_Lef1.Visible = True
+            oForm_SilverTray.Label_Rig1.Visible = True
+            oForm_SilverTray.Label_F3.Visible = True
+            oForm_SilverTray.Label_F4.Visible = True
 
         Else
-            ST1 = False
-            oForm_SilverTray.Label_Lef1.Visible = ST1
-            oForm_SilverTray.Label_Rig1.Visible = ST1
-            oForm_SilverTray.Label_F3.Visible = ST1
-            oForm_SilverTray.Label_F4.Visible = ST1
+            oForm_SilverTray.Label_Lef1.Visible = False
+            oForm_SilverTray.Label_Rig1.Visible = False
+            oForm_SilverTray.Label_F3.Visible = False
+            oForm_SilverTray.Label_F4.Visible = False
         End If
         If 2 <= RNum Then
-            ST2 = True
-            oForm_SilverTray.Label_Lef2.Visible = ST2
-            oForm_SilverTray.Label_Rig2.Visible = ST2
-            oForm_SilverTray.Label_F2.Visible = ST2
+            oForm_SilverTray.Label_Lef2.Visible = True
+            oForm_SilverTray.Label_Rig2.Visible = True
+            oForm_SilverTray.Label_F2.Visible = True
         Else
-            ST2 = False
-            oForm_SilverTray.Label_Lef2.Visible = ST2
-            oForm_SilverTray.Label_Rig2.Visible = ST2
-            oForm_SilverTray.Label_F2.Visible = ST2
+            oForm_SilverTray.Label_Lef2.Visible = False
+            oForm_SilverTray.Label_Rig2.Visible = False
+            oForm_SilverTray.Label_F2.Visible = False
         End If
         If 3 <= RNum Then
-            ST3 = True
-            oForm_SilverTray.Label_Lef3.Visible = ST3
-            oForm_SilverTray.Label_Rig3.Visible = ST3
-            oForm_SilverTray.Label_F1.Visible = ST3
+            oForm_SilverTray.Label_Lef3.Visible = True
+            oForm_SilverTray.Label_Rig3.Visible = True
+            oForm_SilverTray.Label_F1.Visible = True
         Else
-            ST3 = False
-            oForm_SilverTray.Label_Lef3.Visible = ST3
-            oForm_SilverTray.Label_Rig3.Visible = ST3
-            oForm_SilverTray.Label_F1.Visible = ST3
+            oForm_SilverTray.Label_Lef3.Visible = False
+            oForm_SilverTray.Label_Rig3.Visible = False
+            oForm_SilverTray.Label_F1.Visible = False
         End If
     End Sub
 #End Region
@@ -2122,7 +2105,7 @@ Public Class F_Persona
     End Sub
     '一覧の大きさを決定する
     Public Sub ShowListDef(ByVal SizeFlag As Integer)
-        Dim SmallSize, FullSizeImgB As Integer
+        Dim FullSizeImgB As Integer
         Dim FullSizeImgA As Integer
         Dim myPath As GraphicsPath
         Dim myListPath, myPaneleListPath As GraphicsPath
