@@ -413,7 +413,7 @@ Public Class F_Persona
             'ファイルを閉じる
             fs.Close()
         Catch ex As System.Exception
-            MessageBox.Show(ex.Message.ToString(), "Iniファイル書き込みエラー")
+            MessageBox.Show(ex.Message, "Iniファイル書き込みエラー")
         End Try
     End Sub
     Public Sub ReadSet()
@@ -451,16 +451,16 @@ Public Class F_Persona
                             ' to 34 belong to set files. It is rewritten for every line, so
                             ' the last line decides it. An empty file leaves its slot Nothing,
                             ' and the opening list ends at that index.
-                            ArrayOPAnime(4 + i) = "Set file" & CStr(i) & ControlChars.Tab & "0"
+                            ArrayOPAnime(4 + i) = "Set file" & i & ControlChars.Tab & "0"
                         Catch ex As System.Exception
                             MsgBox(ex.Message)
-                            ArrayOPAnime(4 + i) = "Set file" & CStr(i) & ControlChars.Tab & "1"
+                            ArrayOPAnime(4 + i) = "Set file" & i & ControlChars.Tab & "1"
                         End Try
                     Loop
                     'ファイルを閉じる
                     FileStr.Close()
                 Else
-                    ArrayOPAnime(4 + i) = "Set file" & CStr(i) & ControlChars.Tab & "2"
+                    ArrayOPAnime(4 + i) = "Set file" & i & ControlChars.Tab & "2"
                 End If
             Next
             ArrayOPAnime(3) = "SetFile DirCheck" & ControlChars.Tab & "0"
@@ -489,7 +489,7 @@ Public Class F_Persona
             fs.Close()
 
         Catch ex As System.Exception
-            MessageBox.Show(ex.Message.ToString(), ":WriteSL()")
+            MessageBox.Show(ex.Message, ":WriteSL()")
         End Try
     End Sub
     ''' <summary>
@@ -844,7 +844,7 @@ Public Class F_Persona
                 TimerDefCT = TimerDefCT + 1
             End If
         Catch ex As System.Exception
-            MsgBox(ex.Message & "：エラーimg=" & CStr(i))
+            MsgBox(ex.Message & "：エラーimg=" & i)
         End Try
 
     End Sub
@@ -878,7 +878,7 @@ Public Class F_Persona
                 TimerRanCT = TimerRanCT + 1
             End If
         Catch ex As system.exception
-            MsgBox(ex.Message & "：エラーimg=" & CStr(i))
+            MsgBox(ex.Message & "：エラーimg=" & i)
         End Try
 
     End Sub
@@ -947,7 +947,7 @@ Public Class F_Persona
                 TimerRanCT = TimerRanCT + 1
             End If
         Catch ex As system.exception
-            MsgBox(ex.Message & "：エラーimg=" & CStr(i))
+            MsgBox(ex.Message & "：エラーimg=" & i)
         End Try
     End Sub
 
@@ -983,7 +983,7 @@ Public Class F_Persona
                 TimerRanCT = TimerRanCT + 1
             End If
         Catch ex As system.exception
-            MsgBox(ex.Message & "：エラーimg=" & CStr(i))
+            MsgBox(ex.Message & "：エラーimg=" & i)
         End Try
     End Sub
 
@@ -1061,7 +1061,7 @@ Public Class F_Persona
             Thread.Sleep(1000)
             ArrayOPAnime(0) = "Graphical User Interface" & ControlChars.Tab & "0"
         Catch ex As System.Exception
-            MessageBox.Show(ex.Message.ToString(), "OPListShow()エラー")
+            MessageBox.Show(ex.Message, "OPListShow()エラー")
             ArrayOPAnime(0) = "Graphical User Interface" & ControlChars.Tab & "1"
         End Try
     End Sub
@@ -1120,7 +1120,7 @@ Public Class F_Persona
             Dim strSndName As String : strSndName = System.IO.Path.GetFileNameWithoutExtension(sPath)
             ' Entry format: index, tab, name without extension, tab, full path, tab, "00:00".
             ' ListHead shows field 1 and AudioPlay opens field 2.
-            Dim strSndData As String : strSndData = CStr(sCount) & ControlChars.Tab & strSndName & ControlChars.Tab & sPath & ControlChars.Tab & strSndTime
+            Dim strSndData As String : strSndData = sCount & ControlChars.Tab & strSndName & ControlChars.Tab & sPath & ControlChars.Tab & strSndTime
             ' ReDim Preserve to sCount keeps entries 0 to sCount and drops any above, so
             ' entries must arrive in rising order.
             ReDim Preserve SndFiles(sCount)
@@ -1341,7 +1341,7 @@ Public Class F_Persona
             Return FSeqence
         End Get
         Set(ByVal value As Integer)
-            MoveSndSeqence(CDbl(value))
+            MoveSndSeqence(value)
         End Set
     End Property
 
