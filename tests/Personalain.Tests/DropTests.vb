@@ -1,6 +1,6 @@
 ''' <summary>
-''' Job 3: audio files and folders dropped on the character replace the playlist; any other
-''' file refuses the drop.
+''' Audio files and folders dropped on the character replace the playlist; any other file
+''' refuses the drop.
 ''' </summary>
 Public Class DropTests
     Inherits PersonaTest
@@ -59,5 +59,20 @@ Public Class DropTests
         Assert.Equal(1, Persona.SysAnim)
         Assert.Equal(2, Field(Of Integer)(Persona, "SysActFlag"))
         Assert.Null(Persona.SndFiles(0))
+    End Sub
+
+    <Fact>
+    Public Sub DropOnAShownListRebuildsItsRows()
+        Start(IniText(showList:=True), Tracks(1))
+        Dim folder As String = Path.Combine(WorkDir, "more")
+        WriteWav(Path.Combine(folder, "a", "x.wav"), 1)
+        WriteWav(Path.Combine(folder, "b", "y.wav"), 1)
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {folder}), 0, 10, 10, DragDropEffects.Copy, DragDropEffects.Copy)
+        Invoke(Persona, "OnDragDrop", e)
+
+        Dim list As SoundList = Form(Of SoundList)("oForm_SoundList")
+        Assert.Equal(2, list.ListBox1.Items.Count)
+        Key(Persona, Keys.B)
+        Assert.Equal(1, list.ListBox1.SelectedIndex)
     End Sub
 End Class

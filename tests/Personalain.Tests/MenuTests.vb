@@ -1,6 +1,5 @@
 ''' <summary>
-''' Jobs 2, 12 and 13: the menu items, saving on exit and reading back on start, and the tray
-''' icon's click.
+''' The menu items, saving on exit and reading back on start, and the tray icon's click.
 ''' </summary>
 Public Class MenuTests
     Inherits PersonaTest
@@ -74,5 +73,19 @@ Public Class MenuTests
         Invoke(Field(Of NotifyIcon)(Persona, "NotifyIcon1"), "OnClick", EventArgs.Empty)
         Assert.Equal("Acutivate" & vbTab & "0", status(36))
         Assert.True(Form(Of Button_PP)("oForm_Button_PP").Visible And Form(Of PlaySeq)("oForm_PlaySeq").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub AlwaysOnTopItemTurnsTopMostOffAndBackOn()
+        Start(IniText(showButton:=True))
+        Dim item As MenuItem = Field(Of MenuItem)(Persona, "MMenu_Topmost")
+        Dim pp As Button_PP = Form(Of Button_PP)("oForm_Button_PP")
+
+        item.PerformClick()
+        Assert.True(item.Checked)
+        Assert.False(Persona.TopMost Or pp.TopMost)
+        item.PerformClick()
+        Assert.False(item.Checked)
+        Assert.True(Persona.TopMost And pp.TopMost)
     End Sub
 End Class

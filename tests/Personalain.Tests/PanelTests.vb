@@ -1,6 +1,6 @@
 ''' <summary>
-''' Jobs 7, 8 and 11: the seek marker and the volume slider are dragged along their slants, the
-''' character carries the panels, and in reposition mode a panel moves on its own.
+''' The seek marker and the volume slider are dragged along their slants, the character carries
+''' the panels, and in reposition mode a panel moves on its own.
 ''' </summary>
 Public Class PanelTests
     Inherits PersonaTest

@@ -1,8 +1,8 @@
 Imports Microsoft.DirectX.AudioVideoPlayback
 
 ''' <summary>
-''' Jobs 4, 5, 6 and 10: the buttons and keys, the time window and the end of a track, on
-''' tracks played through the Audio stand-in.
+''' The buttons and keys, the time window and the end of a track, on tracks played through the
+''' Audio stand-in.
 ''' </summary>
 Public Class PlaybackTests
     Inherits PersonaTest
@@ -155,5 +155,16 @@ Public Class PlaybackTests
         Assert.Equal(0, Persona.SndNextFile)
         Assert.True(Audio.Playing)
         Assert.True(timerSnd.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub SavedPlaylistPlaysBeforeTheListWasEverShown()
+        Start(IniText(listSelect:=1), Tracks(1, 1))
+        Dim list As SoundList = Form(Of SoundList)("oForm_SoundList")
+        Assert.False(list.Visible)
+
+        Key(Persona, Keys.X)
+        Assert.True(Persona.SndAudios.Playing)
+        Assert.Equal(1, list.ListBox1.SelectedIndex)
     End Sub
 End Class

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 9: the sound list plays a chosen track, switches to full screen and back with the slide
+''' The sound list plays a chosen track, switches to full screen and back with the slide
 ''' animations, and can be dragged.
 ''' </summary>
 Public Class SoundListTests

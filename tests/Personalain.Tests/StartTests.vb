@@ -1,6 +1,6 @@
 ''' <summary>
-''' Job 1: Main opens F_Persona; Load reads the settings, the set files and the playlist, the
-''' opening list reports them and the animation loop runs.
+''' Main opens F_Persona; Load reads the settings, the set files and the playlist, the opening
+''' list reports them and the animation loop runs.
 ''' </summary>
 Public Class StartTests
     Inherits PersonaTest
