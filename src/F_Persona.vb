@@ -129,7 +129,7 @@ Public Class F_Persona
     'ボリュームフィードルド
     Public SndVolX As Integer
 
-    Private SubFolderCT As Integer
+    Private SndFileCT As Integer
     '通常拡張子判断フィールド（0=True 1=Flase）
     Private DD_GetFlag As Integer
 
@@ -761,9 +761,9 @@ Public Class F_Persona
             'ドラッグされているファイルを配列で返す
             'フォルダの場合はフォルダ名
             files = CType(e.Data.GetData(DataFormats.FileDrop), String())
-            ' SubFolderCT numbers the audio files in the order they are found, whether
+            ' SndFileCT numbers the audio files in the order they are found, whether
             ' dropped directly or found inside folders.
-            SubFolderCT = 0
+            SndFileCT = 0
             'ドラッグされたファイル数分読み込みだけする
             For FileCT = 0 To files.Length - 1
                 GetAllFiles(files(FileCT), "*.*", ALLFileList)
@@ -790,10 +790,10 @@ Public Class F_Persona
                     'ファイルの種類を調べる
                     Select Case Strings.Right(SybStr, 4)
                         Case ".WAV", ".MP3", ".WMA", ".OGG"
-                            ReadSound(ALLFiles(i), SubFolderCT)
+                            ReadSound(ALLFiles(i), SndFileCT)
                             ' Counts only audio files, so entries found in folders get
                             ' consecutive indexes.
-                            SubFolderCT = SubFolderCT + 1
+                            SndFileCT = SndFileCT + 1
                     End Select
                 Next
                 ' サブフォルダ内を検索する 
@@ -804,8 +804,8 @@ Public Class F_Persona
                     GetAllFiles(subFolder, searchPattern, files)
                 Next
             Else
-                ReadSound(folder, SubFolderCT)
-                SubFolderCT = SubFolderCT + 1
+                ReadSound(folder, SndFileCT)
+                SndFileCT = SndFileCT + 1
             End If
         Catch ex As System.Exception
             MsgBox(ex.Message)
